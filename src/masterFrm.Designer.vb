@@ -1,0 +1,66 @@
+Partial Class masterFrm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents KkkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents QuitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents stl1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TSPB1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents stl2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tbSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbConnect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents tbQuit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SceneEditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AssignAddressToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InterfaceResetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UpdateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TimerRead As System.Windows.Forms.Timer
+    Friend WithEvents TimerOver As System.Windows.Forms.Timer
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents tsslReceive As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tsbtnSenceEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbtnAssignAddress As System.Windows.Forms.ToolStripButton
+    Friend WithEvents dgDevice As System.Windows.Forms.DataGridView
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnClear As System.Windows.Forms.Button
+    Friend WithEvents btnRefreshStatus As System.Windows.Forms.Button
+    Friend WithEvents btnSrc As System.Windows.Forms.Button
+    Friend WithEvents tpGroupSetting As System.Windows.Forms.TabPage
+    Friend WithEvents panGroup As System.Windows.Forms.Panel
+    Friend WithEvents ckbGroup15 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup14 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup13 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup12 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup11 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup10 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup9 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup8 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup7 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup6 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup5 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup4 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup3 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup2 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup1 As System.Windows.Forms.CheckBox
+    Friend WithEvents ckbGroup0 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDownloadGroup As System.Windows.Forms.Button
+    Friend WithEvents btnReadGroup As System.Windows.Forms.Button
+    Friend WithEvents tpControl As System.Windows.Forms.TabPage
+    Friend WithEvents pl1 As System.Windows.Forms.Panel
+    Friend WithEvents btnTwinkle As System.Windows.Forms.Button
+    Friend WithEvents btnReset As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,276 @@
+Option Explicit On
+Imports System.Drawing
+
+''' <summary>
+''' Draws text into the Image of a PictureBox through a Graphics bound to that image.
+''' </summary>
+Public Class picPrintTextCls
+
+    ''' <summary>
+    ''' Clears the whole image before drawing, so only the latest text shows. X still advances by
+    ''' the measured width. Picturebox must be set first.
+    ''' </summary>
+    Public Sub Print(ByVal sText As String)
+        Dim frmSourceFormName As String
+        Dim sErrProcedure As String
+
+        ' Any failure goes to a message box. The caption and procedure strings are the same in
+        ' every handler of this class.
+        On Error GoTo Print_Err
+
+        mgfxGraphics.Clear(backColor)
+        ' GraphicsUnit.Pixel makes the size pixels rather than points.
+        mftFont = New Font(msFontName, msFontSize, mfntFontStyle, GraphicsUnit.Pixel)
+        mgfxGraphics.DrawString(sText, mftFont, mbrsColor, msngCurPosX, msngCurPosY, StringFormat.GenericDefault)
+        ' Drawing into the Image does not repaint the control, so the control is refreshed here.
+        mpicPictureBox.Refresh()
+        ' The measured size feeds the next Print on this line and the step taken by NewLine.
+        StringSize = mgfxGraphics.MeasureString(sText, mftFont)
+        msngCurPosX += StringSize.Width
+
+        Exit Sub
+
+Print_Err:
+        frmSourceFormName = "modWord4Word"
+        sErrProcedure = "GetDeviceByName"
+        CriticalError(frmSourceFormName, sErrProcedure)
+    End Sub
+
+    ''' <summary>
+    ''' Errors 482 and 32755 are dropped silently. Clearing the local Err does not clear
+    ''' Information.Err, so the message still shows the current error.
+    ''' </summary>
+    Private Sub CriticalError(ByRef sCaption As String, ByRef sErrProcedure As String)
+        Dim sMessageText As String
+        Cursor.Current = System.Windows.Forms.Cursors.Default
+        Dim Err As ErrObject = Information.Err
+        If Information.Err.Number = 482 Or Information.Err.Number = 32755 Then
+            'don't print this error.
+        Else
+            Err = Nothing
+            sMessageText = "Error:       " & Information.Err.Number & vbCrLf & "Description: " & Information.Err.Description & vbCrLf & "Line #:      " & Information.Err.Erl & vbCrLf & "Caption:     " & sCaption & vbCrLf & "Procedure:   " & sErrProcedure & vbCrLf
+            MsgBox(sMessageText, vbCritical, "ODS Print to Picturebox")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Steps down by the height of the last measured string. Before any Print that height is 0.
+    ''' </summary>
+    Public Sub NewLine()
+
+        On Error Resume Next
+
+        msngCurPosY += StringSize.Height
+        msngCurPosX = 0
+
+    End Sub
+
+    Public Property FontName() As String
+        Get
+            On Error Resume Next
+
+            FontName = msFontName
+            Exit Property
+        End Get
+        Set(ByVal Value As String)
+            On Error Resume Next
+
+            msFontName = Value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Rebinds to pic on every call. Empty text draws as "(Label)". Single-line text starts at Y 9
+    ''' and multi-line text at Y 0. Sizes outside 6 to 26 pixels fall back to 15. Tag keeps the text
+    ''' so it can be read back.
+    ''' </summary>
+    Public Sub Print(ByVal sText As String, ByRef pic As PictureBox, ByVal mFontSize As Byte, ByVal mBackColor As Color)
+
+        Dim frmSourceFormName As String
+        Dim sErrProcedure As String
+
+        On Error GoTo Print_Err
+        Picturebox = pic
+        If sText = "" Then sText = "(Label)"
+        If sText.Contains(vbCrLf) = True Then
+            msngCurPosY = 0
+        Else
+            msngCurPosY = 9
+        End If
+
+        If mFontSize < 6 Or mFontSize > 26 Then mFontSize = 15
+        mgfxGraphics.Clear(mBackColor)
+        mftFont = New Font(msFontName, mFontSize, mfntFontStyle, GraphicsUnit.Pixel)
+        mgfxGraphics.DrawString(sText, mftFont, mbrsColor, msngCurPosX, msngCurPosY, StringFormat.GenericDefault)
+        mpicPictureBox.Refresh()
+        mpicPictureBox.Tag = sText
+
+        Exit Sub
+
+Print_Err:
+        frmSourceFormName = "modWord4Word"
+        sErrProcedure = "GetDeviceByName"
+        CriticalError(frmSourceFormName, sErrProcedure)
+    End Sub
+
+    ''' <summary>
+    ''' Assigning a box with no image loads BlankBackground.bmp from the application folder.
+    ''' Graphics.FromImage throws for indexed pixel formats, which lands in the handler.
+    ''' </summary>
+    Public Property Picturebox() As PictureBox
+        Get
+            On Error Resume Next
+            Picturebox = mpicPictureBox
+            Exit Property
+        End Get
+        Set(ByVal Value As PictureBox)
+            Dim frmSourceFormName As String
+            Dim sErrProcedure As String
+
+            On Error GoTo Picturebox_set_Err
+            mpicPictureBox = Value
+            If Value.Image Is Nothing Then
+                Value.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\BlankBackground.bmp")
+            End If
+            mgfxGraphics = Graphics.FromImage(Value.Image)
+            Exit Property
+
+Picturebox_set_Err:
+            frmSourceFormName = "modWord4Word"
+            sErrProcedure = "GetDeviceByName"
+            CriticalError(frmSourceFormName, sErrProcedure)
+
+        End Set
+    End Property
+
+    Public Property FontSize() As Single
+        Get
+            On Error Resume Next
+            FontSize = msFontSize
+            Exit Property
+        End Get
+        Set(ByVal Value As Single)
+            On Error Resume Next
+            msFontSize = Value
+        End Set
+    End Property
+
+    Public Property FontStyle() As Drawing.FontStyle
+        Get
+            On Error Resume Next
+            FontStyle = mfntFontStyle
+            Exit Property
+        End Get
+        Set(ByVal Value As Drawing.FontStyle)
+            On Error Resume Next
+            mfntFontStyle = Value
+        End Set
+    End Property
+
+    Public Property ForeColor() As Brush
+        Get
+            On Error Resume Next
+            ForeColor = mbrsColor
+            Exit Property
+        End Get
+        Set(ByVal Value As Brush)
+            On Error Resume Next
+            mbrsColor = Value
+        End Set
+    End Property
+
+    Private mfntFontStyle As Drawing.FontStyle
+    Private mftFont As Font
+    Private mbrsColor As Brush = New SolidBrush(Color.FromArgb(248, 248, 248))
+    Private mgfxGraphics As Graphics
+    Private mpicPictureBox As PictureBox
+    Public msngCurPosY As Single = 0
+    Public msngCurPosX As Single = 0
+    Private msFontSize As Single = 10
+    Private StringSize As New SizeF
+    Public backColor As Color
+    Private msFontName As String = "Arial"
+
+    ''' <summary>
+    ''' Copies the image as two bytes per pixel with a 1-bit alpha and 5 bits per colour. mPic.Width
+    ''' must not exceed the image width, or LockBits throws.
+    ''' </summary>
+    Public Sub ReadBitmapData_16Bit555(ByRef mPic As PictureBox, ByRef bmpData As Byte())
+        Dim bitmap As Bitmap = New Bitmap(mPic.Image)
+
+        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format16bppArgb1555)
+        Dim scanline As Integer = bmd.Stride
+
+        Dim bit As System.IntPtr = bmd.Scan0
+        ' Rows are padded to a multiple of 4 bytes. A width of 75 gives 150 bytes, padded to a
+        ' stride of 152. A height of 40 then gives 6080 bytes.
+        Dim dataLength As Integer = bitmap.Height * scanline - 1
+
+        ' The upper bound is the length minus 1, so the array holds exactly Height*Stride bytes.
+        ReDim bmpData(dataLength)
+
+        System.Runtime.InteropServices.Marshal.Copy(bit, bmpData, 0, dataLength + 1)
+
+        bitmap.UnlockBits(bmd)
+    End Sub
+
+    ''' <summary>
+    ''' 5 bits red, 6 bits green and 5 bits blue. With no box or no image, bmpData is left
+    ''' untouched.
+    ''' </summary>
+    Public Sub ReadBitmapData_16Bit565(ByRef mPic As PictureBox, ByRef bmpData As Byte())
+        If mPic Is Nothing Then Exit Sub
+        If mPic.Image Is Nothing Then Exit Sub
+        Dim bitmap As Bitmap = New Bitmap(mPic.Image)
+
+        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format16bppRgb565)
+        Dim scanline As Integer = bmd.Stride
+
+        Dim bit As System.IntPtr = bmd.Scan0
+        Dim dataLength As Integer = bitmap.Height * scanline - 1
+
+        ReDim bmpData(dataLength)
+
+        System.Runtime.InteropServices.Marshal.Copy(bit, bmpData, 0, dataLength + 1)
+
+        bitmap.UnlockBits(bmd)
+    End Sub
+
+    ''' <summary>
+    ''' BmpData must hold at least Height*Stride bytes for this box, or Marshal.Copy throws.
+    ''' </summary>
+    Public Sub WriteBitmapData_16Bit565(ByVal BmpData As Byte(), ByRef mPic As PictureBox)
+        If mPic Is Nothing Then Exit Sub
+        Dim bitmap As Bitmap = New Bitmap(mPic.Image)
+        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.WriteOnly, System.Drawing.Imaging.PixelFormat.Format16bppRgb565)
+        Dim scanline As Integer = bmd.Stride
+
+        Dim bit As System.IntPtr = bmd.Scan0
+        Dim dataLength As Integer = bitmap.Height * scanline - 1
+
+        System.Runtime.InteropServices.Marshal.Copy(BmpData, 0, bit, dataLength + 1)
+        bitmap.UnlockBits(bmd)
+
+        ' The box gets a new image built from the written bitmap, replacing the one it had.
+        mPic.Image = Image.FromHbitmap(bitmap.GetHbitmap)
+        mPic.Refresh()
+    End Sub
+    Public Sub WriteBitmapData_16Bit555(ByVal BmpData As Byte(), ByRef mPic As PictureBox)
+        If mPic Is Nothing Then Exit Sub
+        Dim bitmap As Bitmap = New Bitmap(mPic.Image)
+        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.WriteOnly, System.Drawing.Imaging.PixelFormat.Format16bppRgb555)
+        Dim scanline As Integer = bmd.Stride
+
+        Dim bit As System.IntPtr = bmd.Scan0
+        Dim dataLength As Integer = bitmap.Height * scanline - 1
+
+        ' Copies BmpData.Length bytes, so the caller's buffer size decides how much is written. It
+        ' is meant to equal Height*Stride.
+        System.Runtime.InteropServices.Marshal.Copy(BmpData, 0, bit, BmpData.Length)
+        bitmap.UnlockBits(bmd)
+
+        mPic.Image = Image.FromHbitmap(bitmap.GetHbitmap)
+        mPic.Refresh()
+    End Sub
+
+End Class
