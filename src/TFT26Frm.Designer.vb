@@ -674,7 +674,9 @@ Partial Class TFT26Frm
         'TFT26Frm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' The boxes hold the panel's pixels (captions 104x38, pictures 48x34), so the form is not
+        ' scaled to a font whose size differs from the one it was laid out with.
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(540, 430)
         Me.Controls.Add(Me.picOldNote)
         Me.Controls.Add(Me.picOld)

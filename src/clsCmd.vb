@@ -19,7 +19,7 @@ Public Class clsCmd
     ''' Appends the given bytes. The code treats a length of -1 as an empty buffer. Example: with 5
     ''' bytes held and 3 added, they land at 5..7 and the new upper bound is 7.
     ''' </summary>
-    Sub addBits(ByVal mCpt As eCmdPstType, ByVal ParamArray mItem() As Byte)
+    Sub addBits(ByVal mCpt As eCmdPstType, ByVal mItem() As Byte)
         Dim preLen As Integer = gGetArrayLen(pBit)
         Dim curIndex As Integer
         If preLen = -1 Then

@@ -100,6 +100,35 @@ Partial Public Class masterFrm
     End Enum
 
     ''' <summary>
+    ''' Non-DALI states for OverTime and DaLiReturn. No command code, and no level that the
+    ''' slider, Twinkle or AddCommandFrm sends, takes these values in CurStu.CurrCmd, so a
+    ''' timed-out DALI command reaches "Overtime!".
+    ''' </summary>
+    Private Enum eCmd
+        Monitor_Cmd = &HF8
+        WriteParam = &HFA
+        BbReadWriteOnline = &HFC
+        WriteBuBuData = &HFD
+        DaLiSet = &HFF
+    End Enum
+
+    ''' <summary>
+    ''' The chain that CurStu.cmdFinal tags, as ReceivByteArray reads it: the read chain, each
+    ''' parameter write by the "store DTR as" command that the &amp;H98 branch sends, and the
+    ''' delete that only &amp;H80 finishes.
+    ''' </summary>
+    Private Enum eCmdFinal
+        readPara = eFinalCmd.ReadParaSetting
+        UpdatePowerOnLevel_Ok1 = &H2D
+        UpdateFailerLevel_Ok2 = &H2C
+        UpdateFadetime_Ok3 = &H2E
+        UpdateFadeRate_Ok4 = &H2F
+        UpdateMinLevel_Ok5 = &H2B
+        UpdatePhMaxLevel_Ok6 = &H2A
+        DeleteAllAddr = &H80
+    End Enum
+
+    ''' <summary>
     ''' NullCmd is implicitly 0, so a zeroed command value reads as NullCmd.
     ''' </summary>
     Private Enum eMyCMD

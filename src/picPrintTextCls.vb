@@ -193,25 +193,30 @@ Picturebox_set_Err:
 
     ''' <summary>
     ''' Copies the image as two bytes per pixel with a 1-bit alpha and 5 bits per colour. mPic.Width
-    ''' must not exceed the image width, or LockBits throws.
+    ''' must not exceed the image width, or LockBits throws. libgdiplus locks no 16-bit format, so
+    ''' the pixels are locked as 32-bit and packed here, low byte first.
     ''' </summary>
     Public Sub ReadBitmapData_16Bit555(ByRef mPic As PictureBox, ByRef bmpData As Byte())
         Dim bitmap As Bitmap = New Bitmap(mPic.Image)
 
-        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format16bppArgb1555)
-        Dim scanline As Integer = bmd.Stride
-
-        Dim bit As System.IntPtr = bmd.Scan0
+        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.ReadOnly, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
         ' Rows are padded to a multiple of 4 bytes. A width of 75 gives 150 bytes, padded to a
         ' stride of 152. A height of 40 then gives 6080 bytes.
-        Dim dataLength As Integer = bitmap.Height * scanline - 1
-
-        ' The upper bound is the length minus 1, so the array holds exactly Height*Stride bytes.
-        ReDim bmpData(dataLength)
-
-        System.Runtime.InteropServices.Marshal.Copy(bit, bmpData, 0, dataLength + 1)
-
+        Dim scanline As Integer = (mPic.Width * 2 + 3) And Not 3
+        Dim argb(bmd.Stride * bitmap.Height \ 4 - 1) As Integer
+        System.Runtime.InteropServices.Marshal.Copy(bmd.Scan0, argb, 0, argb.Length)
         bitmap.UnlockBits(bmd)
+
+        ReDim bmpData(bitmap.Height * scanline - 1)
+        Dim c, v As Integer
+        For y As Integer = 0 To bitmap.Height - 1
+            For x As Integer = 0 To mPic.Width - 1
+                c = argb(y * bmd.Stride \ 4 + x)
+                v = If((c >> 24 And &HFF) >= &H80, &H8000, 0) Or ((c >> 19 And &H1F) << 10) Or ((c >> 11 And &H1F) << 5) Or (c >> 3 And &H1F)
+                bmpData(y * scanline + x * 2) = v And &HFF
+                bmpData(y * scanline + x * 2 + 1) = v >> 8
+            Next
+        Next
     End Sub
 
     ''' <summary>
@@ -255,22 +260,38 @@ Picturebox_set_Err:
         mPic.Image = Image.FromHbitmap(bitmap.GetHbitmap)
         mPic.Refresh()
     End Sub
+    ''' <summary>
+    ''' Unpacks 5 bits per colour, low byte first, into the 32-bit pixels, which libgdiplus can lock.
+    ''' </summary>
     Public Sub WriteBitmapData_16Bit555(ByVal BmpData As Byte(), ByRef mPic As PictureBox)
         If mPic Is Nothing Then Exit Sub
         Dim bitmap As Bitmap = New Bitmap(mPic.Image)
-        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.WriteOnly, System.Drawing.Imaging.PixelFormat.Format16bppRgb555)
-        Dim scanline As Integer = bmd.Stride
+        Dim bmd As Imaging.BitmapData = bitmap.LockBits(New Rectangle(0, 0, mPic.Width, bitmap.Height), System.Drawing.Imaging.ImageLockMode.ReadWrite, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Dim scanline As Integer = (mPic.Width * 2 + 3) And Not 3
+        Dim argb(bmd.Stride * bitmap.Height \ 4 - 1) As Integer
+        System.Runtime.InteropServices.Marshal.Copy(bmd.Scan0, argb, 0, argb.Length)
 
-        Dim bit As System.IntPtr = bmd.Scan0
-        Dim dataLength As Integer = bitmap.Height * scanline - 1
-
-        ' Copies BmpData.Length bytes, so the caller's buffer size decides how much is written. It
-        ' is meant to equal Height*Stride.
-        System.Runtime.InteropServices.Marshal.Copy(BmpData, 0, bit, BmpData.Length)
+        ' The caller's buffer size decides how much is written. It is meant to equal
+        ' Height*Stride.
+        Dim i, v As Integer
+        For y As Integer = 0 To bitmap.Height - 1
+            For x As Integer = 0 To mPic.Width - 1
+                i = y * scanline + x * 2
+                If i + 1 >= BmpData.Length Then Exit For
+                v = BmpData(i) Or (CInt(BmpData(i + 1)) << 8)
+                argb(y * bmd.Stride \ 4 + x) = &HFF000000 Or (Expand5(v >> 10) << 16) Or (Expand5(v >> 5) << 8) Or Expand5(v)
+            Next
+        Next
+        System.Runtime.InteropServices.Marshal.Copy(argb, 0, bmd.Scan0, argb.Length)
         bitmap.UnlockBits(bmd)
 
         mPic.Image = Image.FromHbitmap(bitmap.GetHbitmap)
         mPic.Refresh()
     End Sub
+
+    Private Function Expand5(ByVal v As Integer) As Integer
+        v = v And &H1F
+        Return (v << 3) Or (v >> 2)
+    End Function
 
 End Class
