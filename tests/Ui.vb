@@ -119,7 +119,9 @@ Public Module Ui
             If f.Modal AndAlso f.Visible AndAlso Not Handled.Contains(f) Then
                 Handled.Add(f)
                 Seen.Add(TextOf(f))
-                If Answers.Count > 0 Then Answers.Dequeue()(f) Else f.Close()
+                ' Answered after this tick, so that a dialog the answer opens is seen in turn.
+                Dim answer As Action(Of Form) = If(Answers.Count > 0, Answers.Dequeue(), Sub(d) d.Close())
+                f.BeginInvoke(CType(Sub() answer(f), MethodInvoker))
             End If
         Next
     End Sub

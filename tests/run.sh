@@ -4,7 +4,11 @@
 set -u
 cd "$(dirname "$0")/.."
 make -s -C stubs >/dev/null || exit 1
-dotnet build tests -v q -nologo 2>&1 | grep -E " error |rror\(s\)" | sort -u
+if ! build=$(dotnet build tests -v q -nologo 2>&1); then
+    grep -E " error " <<<"$build" | sort -u
+    echo "0 passed, 1 failed"
+    exit 1
+fi
 bin=tests/bin/Debug/net48
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 log=$(mktemp)
