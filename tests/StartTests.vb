@@ -8,6 +8,8 @@ Public Class StartTests
         Dim f As masterFrm = TFT26PageSetting.My.MyProject.Forms.masterFrm
         If Not f.Visible Then f.Show()
         Assert.True(PumpUntil(Function() f.stl1.Text = "--Connected--", 10), f.stl1.Text)
+        ' Replies still on their way from an earlier job are handled before the next one starts.
+        Pump(200)
         Return f
     End Function
 

@@ -97,9 +97,9 @@ Public Module Ui
                End Sub
     End Function
 
-    ''' <summary>Clicks a control that has no PerformClick, as the mouse would.</summary>
-    Public Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    ''' <summary>Raises a control's event as the mouse would: a click, or another On... method.</summary>
+    Public Sub Click(ByVal c As Control, Optional ByVal method As String = "OnClick")
+        c.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {GetType(EventArgs)}, Nothing).Invoke(c, {EventArgs.Empty})
     End Sub
 
     Public Function Controls(ByVal parent As Control) As IEnumerable(Of Control)
