@@ -48,7 +48,7 @@ Partial Public Class masterFrm
                 addDevice(getChildNodeTextByName(mRecNodeChild, "Addr_"),
                        "",
                        getChildNodeTextByName(mRecNodeChild, "Status_", 1),
-                       getChildNodeTextByName(mRecNodeChild, "Type_", 2))
+                       getChildNodeTextByName(mRecNodeChild, "Type_", 2), True)
             Next
         End If
 
@@ -62,7 +62,7 @@ Partial Public Class masterFrm
                 '<Commnad_>Close - 01C00080</Commnad_>
                 '<Delay_>300</Delay_>
 
-                AddCommand(getChildNodeTextByName(mRecNodeChild, "Type_", 1),
+                AddCommand(getChildNodeTextByName(mRecNodeChild, "Type_", 7),
                             getChildNodeTextByName(mRecNodeChild, "Addr_"),
                             getChildNodeTextByName(mRecNodeChild, "Value_"),
                             getChildNodeTextByName(mRecNodeChild, "Commnad_"),

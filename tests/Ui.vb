@@ -91,7 +91,8 @@ Public Module Ui
     ''' <summary>Types into the dialog's text box (an InputBox) or file name box, then presses the button.</summary>
     Public Function Enter(ByVal text As String, Optional ByVal caption As String = "OK") As Action(Of Form)
         Return Sub(f)
-                   Dim box As Control = Controls(f).FirstOrDefault(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                   Dim box As Control = If(Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown),
+                                           CType(Controls(f).OfType(Of TextBox)().First(), Control))
                    box.Text = text
                    Press(caption)(f)
                End Sub
