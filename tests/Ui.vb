@@ -17,6 +17,7 @@ Public Module Ui
     Public ReadOnly Seen As New List(Of String)
     Public ReadOnly Out As String = NewFolder()
     Private Watcher As Windows.Forms.Timer
+    Private Failed As ExceptionDispatchInfo
     Private ReadOnly UiThread As Thread = StartThread()
 
     Private Function StartThread() As Thread
@@ -48,8 +49,10 @@ Public Module Ui
         Work.Add(Sub()
                      Seen.Clear()
                      Answers.Clear()
+                     Failed = Nothing
                      Try
                          body()
+                         If Failed IsNot Nothing Then Failed.Throw()
                      Catch ex As Exception
                          failure = ExceptionDispatchInfo.Capture(ex)
                      Finally
@@ -122,7 +125,14 @@ Public Module Ui
                 Seen.Add(TextOf(f))
                 ' Answered after this tick, so that a dialog the answer opens is seen in turn.
                 Dim answer As Action(Of Form) = If(Answers.Count > 0, Answers.Dequeue(), Sub(d) d.Close())
-                f.BeginInvoke(CType(Sub() answer(f), MethodInvoker))
+                f.BeginInvoke(CType(Sub()
+                                        Try
+                                            answer(f)
+                                        Catch ex As Exception
+                                            Failed = ExceptionDispatchInfo.Capture(ex)
+                                            f.Close()
+                                        End Try
+                                    End Sub, MethodInvoker))
             End If
         Next
     End Sub
