@@ -24,6 +24,8 @@ Public Class TFT26Frm
 	''' Null_pageType.
 	''' </summary>
 	Private Sub newFile()
+		' Page 1 is shown first, so that the page on screen is stored into the old pages, not the new.
+		txtPageIndex.Value = 1
 		pTPCllt.Clear()
 		Dim aPage As clsTFTpage
 		Dim aSection As clsTFTsection
@@ -68,7 +70,6 @@ Public Class TFT26Frm
 			End If
 		Next
 		showTFT_Info(1)
-		txtPageIndex.Value = 1
 		pFileName = ""
 		FileChanged(False)
 	End Sub
@@ -776,6 +777,7 @@ Err:    MsgBox(Err.Description, , "Err")
 
 		pFileName = ofdDevice.FileName
 		Me.Cursor = Cursors.WaitCursor
+		txtPageIndex.Value = 1
 		OpenXmlFile(pFileName)
 		showTFT_Info(1)
 		FileChanged(False)

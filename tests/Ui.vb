@@ -12,7 +12,7 @@ Public Module Ui
 
     Private ReadOnly Work As New BlockingCollection(Of Action)
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
-    Private ReadOnly Handled As New HashSet(Of Form)
+    Private ReadOnly Handled As New Dictionary(Of Form, Date)
     ''' <summary>The text of every dialog seen, in order.</summary>
     Public ReadOnly Seen As New List(Of String)
     Public ReadOnly Out As String = NewFolder()
@@ -94,6 +94,8 @@ Public Module Ui
     ''' <summary>Types into the dialog's text box (an InputBox) or file name box, then presses the button.</summary>
     Public Function Enter(ByVal text As String, Optional ByVal caption As String = "OK") As Action(Of Form)
         Return Sub(f)
+                   ' A file dialog still filling its list can hang when pressed at once.
+                   Pump(500)
                    Dim box As Control = If(Controls(f).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown),
                                            CType(Controls(f).OfType(Of TextBox)().First(), Control))
                    box.Text = text
@@ -117,11 +119,28 @@ Public Module Ui
         Return f.Text & If(label Is Nothing, "", ": " & label.Text)
     End Function
 
+    ''' <summary>A dialog that is shown again, such as a reused file dialog, is answered again.</summary>
+    Private Sub Hidden(ByVal sender As Object, ByVal e As EventArgs)
+        Dim f As Form = sender
+        If f.Visible Then Exit Sub
+        Handled.Remove(f)
+        RemoveHandler f.VisibleChanged, AddressOf Hidden
+    End Sub
+
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
-        Handled.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
+        For Each f In Handled.Keys.ToList()
+            If f.IsDisposed OrElse Not f.Visible Then
+                Handled.Remove(f)
+            ElseIf Now > Handled(f).AddSeconds(15) AndAlso Not Application.OpenForms.Cast(Of Form)().Any(Function(o) o.Modal AndAlso o.Owner Is f) Then
+                ' An answer that left its dialog open would hang the test: the dialog is closed.
+                Seen.Add("(left open) " & TextOf(f))
+                f.Close()
+            End If
+        Next
         For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-            If f.Modal AndAlso f.Visible AndAlso Not Handled.Contains(f) Then
-                Handled.Add(f)
+            If f.Modal AndAlso f.Visible AndAlso Not Handled.ContainsKey(f) Then
+                Handled(f) = Now
+                AddHandler f.VisibleChanged, AddressOf Hidden
                 Seen.Add(TextOf(f))
                 ' Answered after this tick, so that a dialog the answer opens is seen in turn.
                 Dim answer As Action(Of Form) = If(Answers.Count > 0, Answers.Dequeue(), Sub(d) d.Close())
