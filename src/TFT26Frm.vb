@@ -1009,7 +1009,7 @@ Err_:
         For j = 2 To UBound(mByte) - 2
             ' Calc the sum
             I1 = Sum \ 256 Mod 256
-            Sum = Sum Mod 256 * 256
+            Sum = (Sum Mod 256) * 256
             I2 = I1 Xor mByte(j)
             Sum = Sum Xor gHexToLong(pStrByte(I2))
         Next

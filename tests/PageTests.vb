@@ -4,12 +4,20 @@ Imports TFT26PageSetting
 ''' <summary>The TFT26 page-setting window: pages, captions, icons, files, download, exit (T1 to T7).</summary>
 Public Class PageTests
 
-    ''' <summary>Shows the page-setting window with a new file on page 1.</summary>
+    ''' <summary>Opens the page-setting window afresh, with a new file on page 1.</summary>
     Public Shared Function Pages() As TFT26Frm
+        ' The program runs one main window at a time; the DALI window would read the panel's replies.
+        For Each m In Application.OpenForms.OfType(Of masterFrm)().ToList()
+            Answer(Press("Yes"))
+            m.Close()
+        Next
         Dim t As TFT26Frm = TFT26PageSetting.My.MyProject.Forms.TFT26Frm
+        If t.Visible Then
+            If t.lblFile.Text.EndsWith("*") Then Answer(Press("No"))
+            t.Close()
+            t = TFT26PageSetting.My.MyProject.Forms.TFT26Frm
+        End If
         t.Show()
-        If t.lblFile.Text.EndsWith("*") Then Answer(Press("No"))
-        t.cmdNew.PerformClick()
         Seen.Clear()
         Return t
     End Function
@@ -187,6 +195,76 @@ Public Class PageTests
                 Answer(Press("No"))
                 t.cmdExit.PerformClick()
                 Assert.True(t.IsDisposed)
+            End Sub)
+    End Sub
+
+    ''' <summary>Runs Download with the stand-in's earlier files removed, and waits for its end.</summary>
+    Public Shared Sub Download(ByVal t As TFT26Frm)
+        For Each f In Directory.GetFiles(Ui.Out).Where(Function(n) n.EndsWith(".bin") OrElse n.EndsWith("pages.txt"))
+            IO.File.Delete(f)
+        Next
+        Seen.Clear()
+        Answer(Sub(f)
+                   t.Close()
+                   Assert.False(t.IsDisposed)
+                   Press("OK")(f)
+               End Sub)
+        t.cmdDownload.PerformClick()
+        Assert.True(PumpUntil(Function() Seen.Count > 0 AndAlso Not t.PB.Visible, 60))
+        Assert.Equal({"Download complete!"}, Seen)
+    End Sub
+
+    Public Shared Function Sent() As String()
+        Return Directory.GetFiles(Ui.Out, "*.bin").Select(Function(n) Path.GetFileName(n) & "=" & New FileInfo(n).Length).OrderBy(Function(n) n).ToArray()
+    End Function
+
+    ''' <summary>The data bytes of each page frame that the stand-in received.</summary>
+    Public Shared Function PageData() As String()
+        Return IO.File.ReadAllLines(Path.Combine(Ui.Out, "pages.txt")).Select(Function(l) l.Substring(12, l.Length - 16)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub DownloadSendsPagesThenCaptionsAndPictures()
+        Run(Sub()
+                Dim t As TFT26Frm = Pages()
+                ChooseIcon(t.PicIco10, Color.Red, Color.Blue)
+                Download(t)
+                Dim frames As String() = PageData()
+                Assert.Equal(10, frames.Where(Function(p) p.Length = 98).Count())
+                Assert.Equal("01" & "030101010001FF000102FFFF" & "030101020101030103030303" & "030101040001FF000303FFFF" & "000001000001000000000000", frames(0))
+                Assert.Equal("02" & String.Concat(Enumerable.Repeat("000001FF0001FF00FFFFFFFF", 3)) & "000001000001000000000000", frames(1))
+                Assert.Equal({"caption-1.bin=7904", "caption-2.bin=7904", "caption-3.bin=7904", "caption-4.bin=7904",
+                              "picture-1.bin=3264", "picture-2.bin=3264", "picture-3.bin=3264"}, Sent())
+                Dim red As Byte() = IO.File.ReadAllBytes(Path.Combine(Ui.Out, "picture-1.bin"))
+                Assert.True(Enumerable.Range(0, red.Length \ 2).All(Function(i) red(2 * i) = &HF8 AndAlso red(2 * i + 1) = 0))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadAgainSendsOnlyWhatChanged()
+        Run(Sub()
+                Dim t As TFT26Frm = Pages()
+                Download(t)
+                Download(t)
+                Assert.Equal(10, PageData().Length)
+                Assert.Empty(Sent())
+                Answer(Sub(f)
+                           CType(f, EditLabelFrm).txtLabel.Text = "Bath"
+                           CType(f, EditLabelFrm).cmdOK.PerformClick()
+                       End Sub)
+                Click(t.PicIcoCap11)
+                Download(t)
+                Assert.Equal({"caption-2.bin=7904"}, Sent())
+                Assert.Equal("0301010201010301", PageData()(0).Substring(26, 16))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PicturesArePackedAsRunsOfEqualPixels()
+        Run(Sub()
+                Dim t As TFT26Frm = Pages()
+                Assert.Equal("001F(001F*2)7C00", t.imgByteToCompactStr({0, &H1F, 0, &H1F, 0, &H1F, &H7C, 0}))
+                Assert.Equal("7C00001F7C00(0000*3)", t.imgByteToCompactStr({&H7C, 0, 0, &H1F, &H7C, 0, 0, 0, 0, 0, 0, 0}))
             End Sub)
     End Sub
 
