@@ -7,7 +7,6 @@ Public Class ListTests
     Public Shared Function AddCommands(ByVal ParamArray commands()() As String) As masterFrm
         Dim m As masterFrm = StartTests.Master()
         m.TabControl1.SelectedTab = m.tpAutoControl
-        m.btnClearCMD.Enabled = True
         Answer(Sub(f)
                    Dim d As AddCommandFrm = f
                    For Each c In commands
