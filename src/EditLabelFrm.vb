@@ -4,6 +4,7 @@ Public Class EditLabelFrm
     Private pLabelPic As PictureBox
     Private pBackColor As System.Drawing.Color
     Private pFontsize As Byte
+    Private pLabelText As String
     Sub Init_(ByRef mPic As PictureBox, ByVal mBackcolor As System.Drawing.Color, ByRef fontSize As Byte)
 
         pLabelPic = mPic
@@ -22,18 +23,24 @@ Public Class EditLabelFrm
 
         ' Only OK stores the size; Cancel leaves gTmpByte as it was.
         gTmpByte = CByte(udFontSize.Value)
+        pLabelText = txtLabel.Text
+        pFontsize = gTmpByte
 
         Me.Close()
 
     End Sub
 
     Private Sub EditLabelFrm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Closing draws the label as OK last took it, so a preview that was not taken is undone.
+        Dim prnText As New picPrintTextCls
+        prnText.Print(pLabelText, pLabelPic, pFontsize, pBackColor)
         pLabelPic = Nothing
 
     End Sub
 
     Private Sub EditLabelFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        txtLabel.Text = CStr(pLabelPic.Tag)
+        pLabelText = CStr(pLabelPic.Tag)
+        txtLabel.Text = pLabelText
         ' NumericUpDown throws when given a value outside 6..26, so out-of-range sizes fall back
         ' to 15.
         If pFontsize < 6 Or pFontsize > 26 Then

@@ -74,7 +74,8 @@ Public Class TFT26Frm
 		FileChanged(False)
 	End Sub
     ''' <summary>
-    ''' Closing is refused while a download runs. Cancel in the save prompt keeps the form open.
+    ''' Closing is refused while a download runs. Cancel in the save prompt, or in the save dialog
+    ''' that Yes opens, keeps the form open.
     ''' </summary>
     Private Sub TFT26Frm_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If isBusy() Then
@@ -86,6 +87,7 @@ Public Class TFT26Frm
 			Select Case isSaveFile()
 				Case MsgBoxResult.Yes
 					saveFile()
+					e.Cancel = pChanged
 				Case MsgBoxResult.No
 				Case MsgBoxResult.Cancel
 					e.Cancel = True
@@ -662,6 +664,7 @@ Err:    MsgBox(Err.Description, , "Err")
 			Select Case isSaveFile()
 				Case MsgBoxResult.Yes
 					saveFile()
+					If pChanged Then Exit Sub
 				Case MsgBoxResult.No
 				Case MsgBoxResult.Cancel
 					Exit Sub
@@ -763,6 +766,7 @@ Err:    MsgBox(Err.Description, , "Err")
 			Select Case isSaveFile()
 				Case MsgBoxResult.Yes
 					saveFile()
+					If pChanged Then Exit Sub
 				Case MsgBoxResult.No
 				Case MsgBoxResult.Cancel
 					Exit Sub

@@ -18,7 +18,6 @@ Partial Public Class masterFrm
         Err.Clear()
         retStr = ""
         tmpAddrLen = 3
-        If mByte(1) = &HDD Then tmpAddrLen = 2
 
         ' A frame with fewer than three bytes is reported as an error without an integrity check.
         If UBound(mByte) < 2 Then
@@ -26,6 +25,7 @@ Partial Public Class masterFrm
             showUsbErrData(mByte)
             Exit Sub
         End If
+        If mByte(1) = &HDD Then tmpAddrLen = 2
         If Not (isCmdDaliIntegrity(mByte)) Then
             '接收到的完整性不够
             showUsbErrData(mByte)

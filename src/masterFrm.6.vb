@@ -152,7 +152,7 @@ Partial Public Class masterFrm
     End Sub
 
     Public Function GetMiniTime() As String
-        Dim T As Single = timeGetTime
+        Dim T As Long = timeGetTime
         Dim ms, hh, mm, ss As Integer
         ' timeGetTime counts milliseconds since Windows started, and ms is its last three digits.
         ms = T Mod 1000
@@ -187,8 +187,9 @@ Partial Public Class masterFrm
         End If
 
         ' A countdown of -1 means no run is in progress, so start at row 0. Stopping with Run
-        ' leaves pIndex and the countdown as they are, so the next Start resumes at the same row.
-        If pCountDown < 0 Then
+        ' leaves pIndex and the countdown as they are, so the next Start resumes at the same row,
+        ' or at row 0 when rows were deleted up to that row.
+        If pCountDown < 0 Or pIndex >= dgCommand.Rows.Count Then
             pIndex = 0
             pCountDown = dgCommand.Rows(pIndex).Cells(5).Value
         Else

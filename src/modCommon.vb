@@ -37,9 +37,9 @@ Module modCommon
     ''' Three overloads of one export. Visual Basic picks one by the argument types at each call, so
     ''' each ByVal/ByRef pattern decides whether an address or a value reaches the native copy.
     ''' </summary>
-    Declare Function RtlMoveMemory Lib "kernel32" (ByVal dest As Byte, ByRef src As Integer, ByVal count As Integer) As Integer
+    Declare Function RtlMoveMemory Lib "kernel32" (ByRef dest As Byte, ByRef src As Integer, ByVal count As Integer) As Integer
     Declare Function RtlMoveMemory Lib "kernel32" (ByRef dest As Integer, ByVal src As Integer, ByVal count As Integer) As Integer
-    Declare Function RtlMoveMemory Lib "kernel32" (ByVal dest As Byte, ByVal src As SP_DEVICE_INTERFACE_DETAIL_DATA, ByVal count As Integer) As Integer
+    Declare Function RtlMoveMemory Lib "kernel32" (ByRef dest As Byte, ByRef src As SP_DEVICE_INTERFACE_DETAIL_DATA, ByVal count As Integer) As Integer
     Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Integer) As Integer
     ''' <summary>
     ''' WaitForSingleObject returns this when the wait time runs out with the handle still
@@ -96,7 +96,7 @@ Module modCommon
     ''' Data obtained here is released with HidD_FreePreparsedData once the caps are read.
     ''' </summary>
     Declare Function HidD_GetPreparsedData Lib "hid.dll" (ByVal HidDeviceObject As Integer, ByRef PreparsedData As Integer) As Integer
-    Declare Function HidD_FreePreparsedData Lib "hid.dll" (ByRef PreparsedData As Integer) As Integer
+    Declare Function HidD_FreePreparsedData Lib "hid.dll" (ByVal PreparsedData As Integer) As Integer
     Declare Function HidD_GetAttributes Lib "hid.dll" (ByVal HidDeviceObject As Integer, ByRef Attributes As HIDD_ATTRIBUTES) As Integer
     Declare Function HidP_GetCaps Lib "hid.dll" (ByVal PreparsedData As Integer, ByRef Capabilities As HIDP_CAPS) As Integer
     Declare Function HidP_GetValueCaps Lib "hid.dll" (ByVal ReportType As Short, ByRef ValueCaps As Byte, ByRef ValueCapsLength As Short, ByVal PreparsedData As Integer) As Integer
@@ -161,18 +161,18 @@ Module modCommon
         Dim Usage As Short
         Dim UsagePage As Short
         Dim InputReportByteLength As Short
-        Dim OutputReportByteLength As Integer
+        Dim OutputReportByteLength As Short
         Dim FeatureReportByteLength As Short
-        Dim Reserved() As Integer
-        Dim NumberLinkCollectionNodes As Integer
-        Dim NumberInputButtonCaps As Integer
-        Dim NumberInputValueCaps As Integer
-        Dim NumberInputDataIndices As Integer
-        Dim NumberOutputButtonCaps As Integer
-        Dim NumberOutputValueCaps As Integer
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=17)> Dim Reserved() As Short
+        Dim NumberLinkCollectionNodes As Short
+        Dim NumberInputButtonCaps As Short
+        Dim NumberInputValueCaps As Short
+        Dim NumberInputDataIndices As Short
+        Dim NumberOutputButtonCaps As Short
+        Dim NumberOutputValueCaps As Short
         Dim NumberOutputDataIndices As Short
-        Dim NumberFeatureButtonCaps As Integer
-        Dim NumberFeatureValueCaps As Integer
+        Dim NumberFeatureButtonCaps As Short
+        Dim NumberFeatureValueCaps As Short
         Dim NumberFeatureDataIndices As Short
     End Structure
     Structure HidP_Value_Caps

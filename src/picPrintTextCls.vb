@@ -19,6 +19,7 @@ Public Class picPrintTextCls
         On Error GoTo Print_Err
 
         mgfxGraphics.Clear(backColor)
+        If mftFont IsNot Nothing Then mftFont.Dispose()
         ' GraphicsUnit.Pixel makes the size pixels rather than points.
         mftFont = New Font(msFontName, msFontSize, mfntFontStyle, GraphicsUnit.Pixel)
         mgfxGraphics.DrawString(sText, mftFont, mbrsColor, msngCurPosX, msngCurPosY, StringFormat.GenericDefault)
@@ -100,6 +101,7 @@ Print_Err:
 
         If mFontSize < 6 Or mFontSize > 26 Then mFontSize = 15
         mgfxGraphics.Clear(mBackColor)
+        If mftFont IsNot Nothing Then mftFont.Dispose()
         mftFont = New Font(msFontName, mFontSize, mfntFontStyle, GraphicsUnit.Pixel)
         mgfxGraphics.DrawString(sText, mftFont, mbrsColor, msngCurPosX, msngCurPosY, StringFormat.GenericDefault)
         mpicPictureBox.Refresh()
@@ -132,6 +134,7 @@ Print_Err:
             If Value.Image Is Nothing Then
                 Value.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\BlankBackground.bmp")
             End If
+            If mgfxGraphics IsNot Nothing Then mgfxGraphics.Dispose()
             mgfxGraphics = Graphics.FromImage(Value.Image)
             Exit Property
 
@@ -217,6 +220,7 @@ Picturebox_set_Err:
                 bmpData(y * scanline + x * 2 + 1) = v >> 8
             Next
         Next
+        bitmap.Dispose()
     End Sub
 
     ''' <summary>
@@ -239,6 +243,7 @@ Picturebox_set_Err:
         System.Runtime.InteropServices.Marshal.Copy(bit, bmpData, 0, dataLength + 1)
 
         bitmap.UnlockBits(bmd)
+        bitmap.Dispose()
     End Sub
 
     ''' <summary>
@@ -256,8 +261,8 @@ Picturebox_set_Err:
         System.Runtime.InteropServices.Marshal.Copy(BmpData, 0, bit, dataLength + 1)
         bitmap.UnlockBits(bmd)
 
-        ' The box gets a new image built from the written bitmap, replacing the one it had.
-        mPic.Image = Image.FromHbitmap(bitmap.GetHbitmap)
+        ' The box gets the written bitmap as its new image, replacing the one it had.
+        mPic.Image = bitmap
         mPic.Refresh()
     End Sub
     ''' <summary>
@@ -285,7 +290,7 @@ Picturebox_set_Err:
         System.Runtime.InteropServices.Marshal.Copy(argb, 0, bmd.Scan0, argb.Length)
         bitmap.UnlockBits(bmd)
 
-        mPic.Image = Image.FromHbitmap(bitmap.GetHbitmap)
+        mPic.Image = bitmap
         mPic.Refresh()
     End Sub
 

@@ -138,8 +138,8 @@ Public Class upgradeFrm
     End Sub
 
     ''' <summary>
-    ''' While a command is busy, only the connect button is disabled. The file and update buttons
-    ''' follow the connection state alone.
+    ''' While a command is busy, the connect, file and update buttons are disabled. The file and
+    ''' update buttons also need a connection.
     ''' </summary>
     Private Sub SetCtlStu()
         Dim bl As Boolean
@@ -155,8 +155,8 @@ Public Class upgradeFrm
         cmdLookUp.Enabled = bl
 
         If CurStu.DevStatus = otherMdl.eDevStatus.Connected Then
-            cmdSelFile.Enabled = True
-            cmdUpdate.Enabled = True
+            cmdSelFile.Enabled = bl
+            cmdUpdate.Enabled = bl
 
             cmdLookUp.Enabled = bl
 
@@ -283,6 +283,7 @@ Public Class upgradeFrm
         If PB.Visible = True Then
             PB.Visible = False
         End If
+        txtRecv.Enabled = True
 
         SetCtlStu()
 
@@ -464,6 +465,7 @@ Err:
     Private Sub CtlVarStatusOver()
         CurPst = 0
         PB.Visible = False
+        txtRecv.Enabled = True
         Me.Cursor = System.Windows.Forms.Cursors.Default
         cmdUpdate.Tag = "0"
 
@@ -541,6 +543,8 @@ Err:
                 CurStu.DevStatus = otherMdl.eDevStatus.disConnected
                 CurStu.CmdStaus = otherMdl.eCmdStatus.Free
                 SetCtlStu()
+                br.Close()
+                fs.Close()
 
                 Exit Sub
             End If
@@ -693,6 +697,7 @@ err:
             CurPst = StartPst
         Else
             pFileLen = FileLen(pFilePathName)
+            StartPst = 0
             CurPst = 1
             BlockSize = pFileLen
         End If

@@ -252,12 +252,12 @@ Public Class ControlTests
                 m.btnBegin.PerformClick()
                 Assert.Equal("Stop", m.btnBegin.Text)
                 AddressTests.Scan()
-                Dim rows = m.dgMonitor.Rows.Cast(Of DataGridViewRow)().Select(
+                Dim rows = Function() m.dgMonitor.Rows.Cast(Of DataGridViewRow)().Select(
                     Function(r) String.Join("|", {1, 3, 4, 5}.Select(Function(c) CStr(r.Cells(c).Value)))).ToList()
-                Assert.Contains("Special command|B9 05||", rows)
-                Assert.Contains("(Feedback)|FF||", rows)
-                Assert.Contains("Unicast control|05 99|4|Get device type", rows)
-                Assert.Contains("(Feedback)|06||", rows)
+                Assert.True(PumpUntil(Function() rows().Contains("Unicast control|05 99|4|Get device type"), 5))
+                Assert.Contains("Special command|B9 05||", rows())
+                Assert.Contains("(Feedback)|FF||", rows())
+                Assert.Contains("(Feedback)|06||", rows())
                 Assert.NotEqual("0", m.lblCount.Text)
                 m.btnClear2.PerformClick()
                 Assert.Equal({0, 0}, {m.dgMonitor.Rows.Count, CInt(m.lblCount.Text)})

@@ -46,6 +46,17 @@ Public Class ListTests
                 Assert.True(PumpUntil(Function() m.btnRun.Text = "Start", 10))
                 Assert.True(m.btnAddCMD.Enabled)
                 ControlTests.Expect("100000", "level", "51")
+                ' Stopped while row 2 waits, then rows deleted up to it: the next run starts at row 1.
+                ClearCommands(m)
+                AddCommands({"0", "1", "", "1"}, {"0", "5", "", "100000"})
+                m.btnRun.PerformClick()
+                ControlTests.Expect("100000", "level", "0")
+                m.btnRun.PerformClick()
+                ClearCommands(m)
+                AddCommands({"0", "4", "", "1"})
+                m.btnRun.PerformClick()
+                Assert.True(PumpUntil(Function() m.btnRun.Text = "Start", 10))
+                ControlTests.Expect("100000", "level", "254")
             End Sub)
     End Sub
 

@@ -39,7 +39,11 @@ Public Class UpgradeTests
     Public Sub UpgradeSendsTheWholeFileBlockByBlock()
         Run(Sub()
                 Dim file As String = Image(260)
-                Dim u As upgradeFrm = Upgrade(file, Sub(d) Assert.Equal({file, "260 Byte"}, {d.lblFilePath.Text, d.lblFileByteCount.Text}))
+                Dim u As upgradeFrm = Nothing
+                u = Upgrade(file, Sub(d)
+                                      u = d
+                                      Assert.Equal({file, "260 Byte"}, {d.lblFilePath.Text, d.lblFileByteCount.Text})
+                                  End Sub, Sub() Assert.False(u.cmdUpdate.Enabled OrElse u.cmdSelFile.Enabled))
                 Assert.Equal({"Update complete!"}, Seen.Skip(2))
                 Assert.Equal("6", u.lblSendCount.Text)
                 Assert.Equal(IO.File.ReadAllBytes(file), Received())
@@ -51,12 +55,25 @@ Public Class UpgradeTests
     Public Sub SplitSendsOnlyTheRangeBetweenStartAndEnd()
         Run(Sub()
                 Dim file As String = Image(260)
+                Dim u As upgradeFrm = Nothing
                 Upgrade(file, Sub(d)
+                                  u = d
                                   d.chkSplit.Checked = True
                                   d.txtAddrStart.Text = "8000010"
                                   d.txtAddrEnd.Text = "8000064"
-                              End Sub)
-                Assert.Equal(IO.File.ReadAllBytes(file).Skip(15).Take(84), Received())
+                              End Sub,
+                        Sub()
+                            Assert.True(PumpUntil(Function() Not u.PB.Visible, 20))
+                            Assert.Equal(IO.File.ReadAllBytes(file).Skip(15).Take(84), Received())
+                            ' Then the whole file in the same dialog, connected anew.
+                            u.cmdLookUp.PerformClick()
+                            u.cmdLookUp.PerformClick()
+                            Assert.True(PumpUntil(Function() u.cmdUpdate.Enabled, 5))
+                            u.chkSplit.Checked = False
+                            Answer(Press("OK"))
+                            u.cmdUpdate.PerformClick()
+                        End Sub)
+                Assert.Equal(IO.File.ReadAllBytes(file), Received())
             End Sub)
     End Sub
 
