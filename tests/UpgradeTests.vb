@@ -11,7 +11,7 @@ Public Class UpgradeTests
 
     ''' <summary>Opens Help > upgrade, connects, selects the file, lets prepare set the dialog up,
     ''' presses Update and waits for the transfer to end; started runs right after the press.</summary>
-    Private Shared Function Upgrade(ByVal file As String, ByVal prepare As Action(Of upgradeFrm), Optional ByVal started As Action = Nothing) As upgradeFrm
+    Private Shared Function Upgrade(ByVal file As String, ByVal prepare As Action(Of upgradeFrm), Optional ByVal started As Action(Of upgradeFrm) = Nothing) As upgradeFrm
         Dim u As upgradeFrm = Nothing
         IO.File.Delete(Path.Combine(Ui.Out, "firmware.bin"))
         Answer(Sub(f)
@@ -23,7 +23,7 @@ Public Class UpgradeTests
                    prepare(u)
                    Answer(Press("OK"))
                    u.cmdUpdate.PerformClick()
-                   If started IsNot Nothing Then started()
+                   If started IsNot Nothing Then started(u)
                    PumpUntil(Function() Not u.PB.Visible, 20)
                    u.Close()
                End Sub)
@@ -39,11 +39,8 @@ Public Class UpgradeTests
     Public Sub UpgradeSendsTheWholeFileBlockByBlock()
         Run(Sub()
                 Dim file As String = Image(260)
-                Dim u As upgradeFrm = Nothing
-                u = Upgrade(file, Sub(d)
-                                      u = d
-                                      Assert.Equal({file, "260 Byte"}, {d.lblFilePath.Text, d.lblFileByteCount.Text})
-                                  End Sub, Sub() Assert.False(u.cmdUpdate.Enabled OrElse u.cmdSelFile.Enabled))
+                Dim u As upgradeFrm = Upgrade(file, Sub(d) Assert.Equal({file, "260 Byte"}, {d.lblFilePath.Text, d.lblFileByteCount.Text}),
+                                              Sub(d) Assert.False(d.cmdUpdate.Enabled OrElse d.cmdSelFile.Enabled))
                 Assert.Equal({"Update complete!"}, Seen.Skip(2))
                 Assert.Equal("6", u.lblSendCount.Text)
                 Assert.Equal(IO.File.ReadAllBytes(file), Received())
@@ -55,14 +52,12 @@ Public Class UpgradeTests
     Public Sub SplitSendsOnlyTheRangeBetweenStartAndEnd()
         Run(Sub()
                 Dim file As String = Image(260)
-                Dim u As upgradeFrm = Nothing
                 Upgrade(file, Sub(d)
-                                  u = d
                                   d.chkSplit.Checked = True
                                   d.txtAddrStart.Text = "8000010"
                                   d.txtAddrEnd.Text = "8000064"
                               End Sub,
-                        Sub()
+                        Sub(u)
                             Assert.True(PumpUntil(Function() Not u.PB.Visible, 20))
                             Assert.Equal(IO.File.ReadAllBytes(file).Skip(15).Take(84), Received())
                             ' Then the whole file in the same dialog, connected anew.
@@ -81,7 +76,7 @@ Public Class UpgradeTests
     Public Sub DeviceErrorEndsTheTransferWithItsMessage()
         Run(Sub()
                 Dim file As String = Image(120)
-                Upgrade(file, Sub(d) Return, Sub() IO.File.AppendAllText(file, "grown after the start"))
+                Upgrade(file, Sub(d) Return, Sub(d) IO.File.AppendAllText(file, "grown after the start"))
                 Assert.Equal({"Length error!"}, Seen.Skip(2))
                 Assert.False(IO.File.Exists(Path.Combine(Ui.Out, "firmware.bin")))
             End Sub)
