@@ -461,8 +461,12 @@ int HidD_GetAttributes(int h, HIDD_ATTRIBUTES *a) {
 }
 
 /* ---- kernel32 ---- */
+/* A new handle reads only the reports that come after it, as each HID handle on Windows has its
+   own input buffer. */
 int CreateFileA(const char *name, int access, int share, void *security, int disposition, int flags, int tmpl) {
-    return strcmp(name, DEVICE_PATH) ? -1 : new_handle(FILE_HANDLE, 0);
+    if (strcmp(name, DEVICE_PATH)) return -1;
+    q_count = 0;
+    return new_handle(FILE_HANDLE, 0);
 }
 
 int CreateEventA(void *security, int manual, int initial, const char *name) { return new_handle(EVENT_HANDLE, initial); }
