@@ -434,7 +434,7 @@ Handle:
             Me.Cursor = Cursors.WaitCursor
             .ExeCount = 0
             .Index = 0
-            .cmdFinal = cst_ScanMax
+            .cmdFinal = eDaLiCmd.AddScene_
             .addr_ = CByte(dgDevice.Rows(dgDevice.CurrentRow.Index).Cells(0).Value)
 
             scanSceneUpdate()
@@ -650,12 +650,12 @@ Handle:
         If Not IsNumeric(txtPowerOnDimValue.Text) Then Exit Sub
         If CInt(txtPowerOnDimValue.Text) > 100 Or CInt(txtPowerOnDimValue.Text) < 0 Then Exit Sub
         ' Percent is scaled back to 0-30. For example, 50 sets 15.
-        TraPowerOnDimValue.Value = CType(((txtPowerOnDimValue.Text / 100) * 30), Double)
+        TraPowerOnDimValue.Value = txtPowerOnDimValue.Text / 100 * 30
     End Sub
 
     Private Sub txtFailedDimValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFailedDimValue.TextChanged
         If Not IsNumeric(txtFailedDimValue.Text) Then Exit Sub
         If CInt(txtFailedDimValue.Text) > 100 Or CInt(txtFailedDimValue.Text) < 0 Then Exit Sub
-        traFailedDimValue.Value = CType(((txtFailedDimValue.Text / 100) * 30), Double)
+        traFailedDimValue.Value = txtFailedDimValue.Text / 100 * 30
     End Sub
 End Class

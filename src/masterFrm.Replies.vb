@@ -64,7 +64,7 @@ Partial Public Class masterFrm
         If CurStu.isSpecialCmd Then
             '特殊的命令
             Select Case CurStu.CurrCmd
-                Case &HA1
+                Case eDaLiSpecialCmdAddr.Terminate_Addr
                     ' Terminate is sent twice. After the second, BeginAssign restarts with
                     ' Initialise for CurStu.addr_. Otherwise the progress display is hidden and,
                     ' unless the run was cancelled, a scan of all addresses follows.
@@ -92,18 +92,18 @@ Partial Public Class masterFrm
                     End If
                 ' After the DTR is written, its content is read back before any store command is
                 ' sent. Every branch here does that read.
-                Case &HA3
+                Case eDaLiSpecialCmdAddr.SaveToDTR_Addr
                     If CurStu.cmdFinal = &H80 Then
                         '读ShortAddr
                         DaLiCommandExe(CByte(txtDeviceShortAddr.Tag), eDaLiCmd.GetDTR_value, eDaLiCmdType.DaLi_Command, True, False, 0)
-                    ElseIf CurStu.cmdFinal = cst_ScanMax Then
+                    ElseIf CurStu.cmdFinal = eDaLiCmd.AddScene_ Then
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.GetDTR_value, eDaLiCmdType.DaLi_Command, True, False, 0)
                     Else
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.GetDTR_value, eDaLiCmdType.DaLi_Command, True, False, 0)
                     End If
-                Case &HA5
+                Case eDaLiSpecialCmdAddr.Initialise_
                     ' Initialise is sent twice. The second acknowledgment moves on to
                     ' ScanDeviceAddrPro when cmdFinal is &HB9, and to Randomise otherwise.
                     If CurStu.ExeCount = 0 Then
@@ -117,7 +117,7 @@ Partial Public Class masterFrm
                             Dali_Random()
                         End If
                     End If
-                Case &HA7
+                Case eDaLiSpecialCmdAddr.Randomise_
                     ' Randomise is also sent twice before the first search address goes out.
                     If CurStu.ExeCount = 0 Then
                         CurStu.ExeCount += 1
@@ -126,7 +126,7 @@ Partial Public Class masterFrm
                         CurStu.ExeCount = 0
                         Dali_SearchAddrH(pCurSearchAddr2)
                     End If
-                Case &HA9
+                Case eDaLiSpecialCmdAddr.Compare_
                     ' Cancel is checked before the reply is used, so the search ends with
                     ' Terminate even partway through a range.
                     If CurStu.Cancel_ Then
@@ -189,7 +189,7 @@ Partial Public Class masterFrm
                         CaclSearchRandom(0) ':表示正常的查找过程
                         Dali_SearchAddrH(pCurSearchAddr2)
                     End If
-                Case &HAB
+                Case eDaLiSpecialCmdAddr.WithDraw_
                     If CurStu.ExeCount = 0 Then
                         CurStu.ExeCount += 1
                         Dali_WithDraw()
@@ -210,7 +210,7 @@ Partial Public Class masterFrm
                     End If
                 ' The search address goes out in three parts, H then M then L, each sent on the
                 ' previous one's acknowledgment. Compare is sent only after L.
-                Case &HB1
+                Case eDaLiSpecialCmdAddr.SearchAddrH
                     If CurStu.Cancel_ Then
                         CurStu.ExeCount = 0
                         Dali_Terminate()
@@ -224,7 +224,7 @@ Partial Public Class masterFrm
                         CurStu.ExeCount = 0
                         Dali_SearchAddrM(pCurSearchAddr2)
                     End If
-                Case &HB3
+                Case eDaLiSpecialCmdAddr.SearchAddrM
                     If CurStu.ExeCount < 0 Then
                         CurStu.ExeCount += 1
                         Dali_SearchAddrM(pCurSearchAddr2)
@@ -233,7 +233,7 @@ Partial Public Class masterFrm
                         CurStu.ExeCount = 0
                         Dali_SearchAddrL(pCurSearchAddr2)
                     End If
-                Case &HB5
+                Case eDaLiSpecialCmdAddr.SearchAddrL
                     If CurStu.ExeCount < 0 Then
                         CurStu.ExeCount += 1
                         Dali_SearchAddrL(pCurSearchAddr2)
@@ -244,7 +244,7 @@ Partial Public Class masterFrm
                         Dali_Compare()
 
                     End If
-                Case &HB7
+                Case eDaLiSpecialCmdAddr.ProgramAddr_
                     '需要加入写入的限制,说明:写入时有二个状态,一个是发送特定的指令,另一个是发送写入值addr=255
                     If CurStu.ExeCount = 0 Then
                         CurStu.ExeCount += 1
@@ -253,7 +253,7 @@ Partial Public Class masterFrm
                         CurStu.ExeCount = 0
                         DaLiCommandSpecialExe(eDaLiSpecialCmdAddr.VerifyShortAddr, CByte(pProgramAddr), eDaLiCmdType.DaLi_Command, True, False)
                     End If
-                Case &HB9
+                Case eDaLiSpecialCmdAddr.VerifyShortAddr
                     '命令返回了数据?
                     If CurStu.cmdFinal = &HA9 Then
                         ' Verify answers 255 only when a device now holds pProgramAddr.
@@ -308,14 +308,14 @@ Partial Public Class masterFrm
         ' acknowledged, so it is sent again. The next acknowledgment either finishes or starts the
         ' next parameter in the chain.
         Select Case CurStu.CurrCmd
-            Case &H20
+            Case eDaLiCmd.Reset_dimming
                 If CurStu.ExeCount = 0 Then
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.Reset_dimming, eDaLiCmdType.DaLi_Command, False, False, 0)
                 Else
                     gMsgOK("OK", "Message")
                 End If
-            Case &H2A
+            Case eDaLiCmd.DTR_as_MaxValue_
                 If CurStu.ExeCount > 0 Then
                     CurStu.ExeCount = 0
                     Me.Cursor = Cursors.Default
@@ -324,7 +324,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_MaxValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
                 End If
-            Case &H2B
+            Case eDaLiCmd.DTR_as_MinValue_
                 If CurStu.ExeCount > 0 Then
                     CurStu.ExeCount = 0
                     updateInitMaxDimValuePro()
@@ -332,7 +332,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_MinValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
                 End If
-            Case &H2C
+            Case eDaLiCmd.DTR_as_FailureValue_
                 If CurStu.ExeCount > 0 Then
                     CurStu.ExeCount = 0
                     updateInitFadeTimeValuePro()
@@ -340,7 +340,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_FailureValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
                 End If
-            Case &H2D
+            Case eDaLiCmd.DTR_as_PowerOnValue_
                 If CurStu.ExeCount > 0 Then
                     CurStu.ExeCount = 0
                     updateInitFailedDimValuePro()
@@ -348,7 +348,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_PowerOnValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
                 End If
-            Case &H2E
+            Case eDaLiCmd.DTR_as_FadeTime_
                 If CurStu.ExeCount > 0 Then
                     CurStu.ExeCount = 0
                     updateInitFadeRateValuePro()
@@ -356,7 +356,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_FadeTime_, eDaLiCmdType.DaLi_Command, False, True, 0)
                 End If
-            Case &H2F
+            Case eDaLiCmd.DTR_as_FadeRate_
                 If CurStu.ExeCount > 0 Then
                     CurStu.ExeCount = 0
                     updateInitMinDimValuePro()
@@ -364,7 +364,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_FadeRate_, eDaLiCmdType.DaLi_Command, False, True, 0)
                 End If
-            Case cst_ScanMax
+            Case eDaLiCmd.AddScene_
                 If CurStu.isScan Then
                     If CurStu.ExeCount = 0 Then
                         CurStu.ExeCount += 1
@@ -375,7 +375,7 @@ Partial Public Class masterFrm
                         scanSceneUpdate()
                     End If
                 End If
-            Case &H50
+            Case eDaLiCmd.DelScene_
                 If CurStu.isScan Then
                     If CurStu.ExeCount = 0 Then
                         CurStu.ExeCount += 1
@@ -386,7 +386,7 @@ Partial Public Class masterFrm
                         scanSceneUpdate()
                     End If
                 End If
-            Case &H60, &H70
+            Case eDaLiCmd.AddGroup_, eDaLiCmd.DelGroup_
                 If CurStu.ExeCount > 0 Then
                     CurStu.ExeCount = 0
                     ' Groups are handled by index 0..15. The run ends after the second
@@ -402,7 +402,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     AddGroupPro()
                 End If
-            Case &H80
+            Case eDaLiCmd.UpdateDTR_asAddr
                 ' Store DTR as short address is sent twice. In an assignment run (cmdTop &HA9) the
                 ' run then continues through AssignAddressPro(0); a single change asks the user to
                 ' rescan.
@@ -417,7 +417,7 @@ Partial Public Class masterFrm
                     CurStu.ExeCount += 1
                     DaLiCommandExe(CurStu.addr_, eDaLiCmd.UpdateDTR_asAddr, eDaLiCmdType.DaLi_Command, False, False, 0)
                 End If
-            Case &H90
+            Case eDaLiCmd.GetStatus
                 If CurStu.isScan Then
                     If CurStu.DaliIsReturn Then
                         If dgDevice.Rows.Count > 0 Then
@@ -437,7 +437,7 @@ Partial Public Class masterFrm
                         showStatus(CurStu.DaliReturn)
                     End If
                 End If
-            Case &H97
+            Case eDaLiCmd.GetVersionNumber
                 If CurStu.cmdFinal = &H8001 Then
                     CurStu.CmdStaus = eCmdStatus.Free
                     CurStu.DevStatus = eDevStatus.Connected
@@ -447,7 +447,7 @@ Partial Public Class masterFrm
                     CurStu.readUsbData = True
                     TimerReadCash.Enabled = True
                     TimContent.Tag = ""
-                ElseIf CurStu.cmdFinal = &H8003 Then
+                ElseIf CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         ' The box is cleared and repainted, then the UI thread sleeps for
                         ' cst_SendSize milliseconds. This makes the new value show as a change
@@ -461,7 +461,7 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &H98
+            Case eDaLiCmd.GetDTR_value
                 If CurStu.cmdFinal = &H80 Then
                     ' For a short-address change CurStu.DTR_ holds the plain address, but the DTR
                     ' is expected to read back as 2*addr+1, so address 5 must read back as 11.
@@ -474,7 +474,7 @@ Partial Public Class masterFrm
                     Else
                         gMsgErr("The operation failed.", "Message")
                     End If
-                ElseIf CurStu.cmdFinal = cst_ScanMax Then
+                ElseIf CurStu.cmdFinal = eDaLiCmd.AddScene_ Then
                     ' For this chain a read-back one below DTR_ is accepted as well as an exact
                     ' match. Every parameter chain below needs an exact match, and a mismatch
                     ' stops with "Write DTR Err".
@@ -485,7 +485,7 @@ Partial Public Class masterFrm
                         Me.Cursor = Cursors.Default
                         gMsgErr("Write DTR Err", "Message")
                     End If
-                ElseIf CurStu.cmdFinal = &H2D Then
+                ElseIf CurStu.cmdFinal = eCmdFinal.UpdatePowerOnLevel_Ok1 Then
                     If CurStu.DaliIsReturn And CurStu.DTR_ = CurStu.DaliReturn Then
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_PowerOnValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
@@ -493,7 +493,7 @@ Partial Public Class masterFrm
                         Me.Cursor = Cursors.Default
                         gMsgErr("Write DTR Err", "Message")
                     End If
-                ElseIf CurStu.cmdFinal = &H2C Then
+                ElseIf CurStu.cmdFinal = eCmdFinal.UpdateFailerLevel_Ok2 Then
                     If CurStu.DaliIsReturn And CurStu.DTR_ = CurStu.DaliReturn Then
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_FailureValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
@@ -501,7 +501,7 @@ Partial Public Class masterFrm
                         Me.Cursor = Cursors.Default
                         gMsgErr("Write DTR Err", "Message")
                     End If
-                ElseIf CurStu.cmdFinal = &H2E Then
+                ElseIf CurStu.cmdFinal = eCmdFinal.UpdateFadetime_Ok3 Then
                     If CurStu.DaliIsReturn And CurStu.DTR_ = CurStu.DaliReturn Then
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_FadeTime_, eDaLiCmdType.DaLi_Command, False, True, 0)
@@ -509,7 +509,7 @@ Partial Public Class masterFrm
                         Me.Cursor = Cursors.Default
                         gMsgErr("Write DTR Err", "Message")
                     End If
-                ElseIf CurStu.cmdFinal = &H2F Then
+                ElseIf CurStu.cmdFinal = eCmdFinal.UpdateFadeRate_Ok4 Then
                     If CurStu.DaliIsReturn And CurStu.DTR_ = CurStu.DaliReturn Then
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_FadeRate_, eDaLiCmdType.DaLi_Command, False, True, 0)
@@ -517,7 +517,7 @@ Partial Public Class masterFrm
                         Me.Cursor = Cursors.Default
                         gMsgErr("Write DTR Err", "Message")
                     End If
-                ElseIf CurStu.cmdFinal = &H2B Then
+                ElseIf CurStu.cmdFinal = eCmdFinal.UpdateMinLevel_Ok5 Then
                     If CurStu.DaliIsReturn And CurStu.DTR_ = CurStu.DaliReturn Then
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_MinValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
@@ -525,7 +525,7 @@ Partial Public Class masterFrm
                         Me.Cursor = Cursors.Default
                         gMsgErr("Write DTR Err", "Message")
                     End If
-                ElseIf CurStu.cmdFinal = &H2A Then
+                ElseIf CurStu.cmdFinal = eCmdFinal.UpdatePhMaxLevel_Ok6 Then
                     If CurStu.DaliIsReturn And CurStu.DTR_ = CurStu.DaliReturn Then
                         CurStu.ExeCount = 0
                         DaLiCommandExe(CurStu.addr_, eDaLiCmd.DTR_as_MaxValue_, eDaLiCmdType.DaLi_Command, False, True, 0)
@@ -534,7 +534,7 @@ Partial Public Class masterFrm
                         gMsgErr("Write DTR Err", "Message")
                     End If
                 End If
-            Case &H99
+            Case eDaLiCmd.GetDeviceType
                 If CurStu.isScan Then
                     If CurStu.DaliIsReturn Then
                         If dgDevice.CurrentRow IsNot Nothing Then
@@ -545,8 +545,8 @@ Partial Public Class masterFrm
                     pCurFindIndex = 0
                     scanDeviceType()
                 End If
-            Case &H9A
-                If CurStu.cmdFinal = &H8003 Then
+            Case eDaLiCmd.ValuePhyscMin_
+                If CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         txtMinPhyscDimValue.Text = ""
                         txtMinPhyscDimValue.Refresh()
@@ -560,8 +560,8 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &HA0
-                If CurStu.cmdFinal = &H8003 Then
+            Case eDaLiCmd.ValueCurrent_
+                If CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         txtCurDimValue.Text = ""
                         txtCurDimValue.Refresh()
@@ -572,8 +572,8 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &HA1
-                If CurStu.cmdFinal = &H8003 Then
+            Case eDaLiCmd.ValueMax_
+                If CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         txtMaxDimValue.Text = ""
                         txtMaxDimValue.Refresh()
@@ -584,8 +584,8 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &HA2
-                If CurStu.cmdFinal = &H8003 Then
+            Case eDaLiCmd.ValueMin_
+                If CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         txtMinDimValue.Text = ""
                         txtMinDimValue.Refresh()
@@ -596,8 +596,8 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &HA3
-                If CurStu.cmdFinal = &H8003 Then
+            Case eDaLiCmd.ValuePowerUp_
+                If CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         txtPowerOnDimValue.Text = ""
                         txtPowerOnDimValue.Refresh()
@@ -608,8 +608,8 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &HA4
-                If CurStu.cmdFinal = &H8003 Then
+            Case eDaLiCmd.ValueFailuer_
+                If CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         txtFailedDimValue.Text = ""
                         txtFailedDimValue.Refresh()
@@ -620,8 +620,8 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &HA5
-                If CurStu.cmdFinal = &H8003 Then
+            Case eDaLiCmd.FadeTimeRate_
+                If CurStu.cmdFinal = eCmdFinal.readPara Then
                     If CurStu.DaliIsReturn Then
                         txtFadeTime.Text = ""
                         txtFadeRate.Text = ""
@@ -638,7 +638,7 @@ Partial Public Class masterFrm
                         gMsgErr("Fail", "Message")
                     End If
                 End If
-            Case &HB0
+            Case eDaLiCmd.GetScene_
                 If CurStu.isScan Then
                     Dim tmpChk As CheckBox
                     Dim tmpTra As TrackBar
@@ -670,7 +670,7 @@ Partial Public Class masterFrm
                     CurStu.Index += 1
                     scanSceneRead()
                 End If
-            Case &HC0
+            Case eDaLiCmd.GetGroup0_7
                 If CurStu.DaliIsReturn Then
                     If CurStu.isScan Then
                         ' Group0_7 is kept until the 8..15 reply arrives, and both are then stored
@@ -687,7 +687,7 @@ Partial Public Class masterFrm
                         ' Short addresses 0..63 are read in turn. No reply to the 0..7 query skips
                         ' the address. During the scan the 8..15 query must answer, or the scan
                         ' stops with "Err".
-                        If CurStu.Index >= 64 Then
+                        If CurStu.Index >= cst_ScanMax Then
                             showGroupList()
                             Me.Cursor = Cursors.Default
                         Else
@@ -698,12 +698,12 @@ Partial Public Class masterFrm
                         gMsgErr("Err", "Message")
                     End If
                 End If
-            Case &HC1
+            Case eDaLiCmd.GetGroup8_15
                 If CurStu.DaliIsReturn Then
                     If CurStu.isScan Then
                         AddDeviceRec(CByte(CurStu.Index), CurStu.Group0_7, CurStu.DaliReturn)
                         CurStu.Index += 1
-                        If CurStu.Index >= 64 Then
+                        If CurStu.Index >= cst_ScanMax Then
                             showGroupList()
                             Me.Cursor = Cursors.Default
                         Else
